@@ -1052,8 +1052,9 @@ Partial Public Class Form1
 
     'The line that names a program in the monitor's alert: its file description, else its path.
     Public Function GetFileVersion(ByVal strPath As String) As String
-        If File.Exists(strPath) AndAlso FileVersionInfo.GetVersionInfo(strPath).FileDescription <> "" Then
-            Return FileVersionInfo.GetVersionInfo(strPath).FileDescription
+        If File.Exists(strPath) Then
+            Dim description As String = FileVersionInfo.GetVersionInfo(strPath).FileDescription
+            If description <> "" Then Return description
         End If
         Return strPath
     End Function
