@@ -999,8 +999,9 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Adds a row for each file in the all users' and the current user's Startup folders: the file
-    ''' name, the command (a shortcut's target), the folder and "Start menu". A folder that is unset
-    ''' or missing adds nothing.
+    ''' name, the command (a shortcut's target; with arguments, "target" arguments, quoted as a
+    ''' registry command is), the folder and "Start menu". A folder that is unset or missing adds
+    ''' nothing.
     ''' </summary>
     Public Sub RecordStartMenu(ByVal lvwView As ListView)
         Dim wsh As New WshShell
@@ -1012,7 +1013,8 @@ Partial Public Class Form1
                 For Each strFile As String In Directory.GetFiles(folder)
                     Dim obj As ListViewItem = lvwView.Items.Add(Path.GetFileName(strFile))
                     If LCase(Path.GetExtension(strFile)) = ".lnk" Then
-                        obj.SubItems.Add(wsh.CreateShortcut(strFile).TargetPath)
+                        Dim shortcut As IWshShortcut = wsh.CreateShortcut(strFile)
+                        obj.SubItems.Add(If(shortcut.Arguments = "", shortcut.TargetPath, """" & shortcut.TargetPath & """ " & shortcut.Arguments))
                     Else
                         obj.SubItems.Add(strFile)
                     End If

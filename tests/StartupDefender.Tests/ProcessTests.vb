@@ -2,12 +2,9 @@ Imports System.Reflection
 Imports Startup_Defender
 
 Public Class ProcessTests
-    'Mono cannot show the processes tab, so its lists get the window handles that showing it gives.
+    'Opens the processes and services tab as a user does.
     Public Sub New()
-        Ui.Run(Sub()
-                   Dim handle As IntPtr = Ui.Main.ListW.Handle
-                   handle = Ui.Main.Ban_list.Handle
-               End Sub)
+        Ui.Run(Sub() Ui.Main.TabControl1.SelectedIndex = 1)
     End Sub
 
     'Starts a copy of sleep under a name of its own, so that a ban reaches only this test's process.
@@ -21,21 +18,13 @@ Public Class ProcessTests
     End Function
 
     ''' <summary>
-    ''' Clicks a button of the processes tab. Mono cannot show that tab: opening it also lists the
-    ''' services, which needs Windows' service manager, so a PerformClick would find it hidden.
-    ''' </summary>
-    Private Shared Sub Click(ByVal button As Button)
-        GetType(Button).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(button, {EventArgs.Empty})
-    End Sub
-
-    ''' <summary>
     ''' Refreshes the process list. Mono reads a process's name only when it is asked for, so a
     ''' process of the machine's that exits meanwhile fails the refresh; it is then read again.
     ''' </summary>
     Private Shared Sub Refresh()
         For attempt As Integer = 1 To 3
             Try
-                Ui.Run(Sub() Click(Ui.Main.Button7))
+                Ui.Run(Sub() Ui.Main.Button7.PerformClick())
                 Return
             Catch ex As TargetInvocationException When TypeOf ex.InnerException Is InvalidOperationException AndAlso attempt < 3
             End Try
@@ -96,7 +85,7 @@ Public Class ProcessTests
         Dim child As Process = StartCopy("sdkilled")
         SelectProcess(child)
 
-        Ui.Start(Sub() Click(Ui.Main.Button1))
+        Ui.Start(Sub() Ui.Main.Button1.PerformClick())
 
         Assert.Equal("Process has been killed", Ui.CloseMessage())
         Assert.True(child.WaitForExit(5000))
@@ -110,14 +99,14 @@ Public Class ProcessTests
             SelectProcess(banned)
             Ui.Run(Sub()
                        Ui.Main.ComboBox1.SelectedIndex = 1
-                       Click(Ui.Main.Button12)
+                       Ui.Main.Button12.PerformClick()
                    End Sub)
 
             Assert.True(banned.WaitForExit(10000))
             Assert.False(spared.HasExited)
         Finally
             spared.Kill()
-            Ui.Run(Sub() Click(Ui.Main.Button6))
+            Ui.Run(Sub() Ui.Main.Button6.PerformClick())
         End Try
     End Sub
 
@@ -140,18 +129,18 @@ Public Class ProcessTests
             SelectProcess(first)
             Ui.Start(Sub()
                          Ui.Main.ComboBox1.SelectedIndex = 0
-                         Click(Ui.Main.Button12)
-                         Click(Ui.Main.Button12)
+                         Ui.Main.Button12.PerformClick()
+                         Ui.Main.Button12.PerformClick()
                      End Sub)
             Assert.Equal("l", Ui.CloseMessage())
             SelectProcess(second)
             Ui.Run(Sub()
                        Ui.Main.ComboBox1.SelectedIndex = 1
-                       Click(Ui.Main.Button12)
+                       Ui.Main.Button12.PerformClick()
                    End Sub)
 
             Assert.Equal({"sdkept1|CloseMainWindow", "sdkept2|Kill"}, BansAfterARestart().OrderBy(Function(ban) ban))
-            Ui.Run(Sub() Click(Ui.Main.Button6))
+            Ui.Run(Sub() Ui.Main.Button6.PerformClick())
             Assert.Empty(Ui.Get(Function() Ui.Main.Ban_list.Items.Cast(Of ListViewItem).ToArray()))
             Assert.Empty(BansAfterARestart())
         Finally
@@ -159,5 +148,25 @@ Public Class ProcessTests
                 If Not child.HasExited Then child.Kill()
             Next
         End Try
+    End Sub
+
+    'The status that the services list shows for a service, by its name.
+    Private Shared Function ServiceStatus(ByVal name As String) As String
+        Return Ui.Rows(Function() Ui.Main.ListView5).Select(Function(row) row.Split("|"c)).First(Function(fields) fields(1) = name)(2)
+    End Function
+
+    <Fact>
+    Public Sub TheTabListsTheServicesAndItsButtonsChangeTheSelectedOne()
+        Assert.Equal("Running", ServiceStatus("Spooler"))
+        Ui.SelectRow(Function() Ui.Main.ListView5, "Print Spooler")
+
+        Ui.Run(Sub() Ui.Main.Button3.PerformClick())
+        Assert.Equal("Stopped", ServiceStatus("Spooler"))
+        Ui.Run(Sub() Ui.Main.Button4.PerformClick())
+        Assert.Equal("Running", ServiceStatus("Spooler"))
+        Ui.Run(Sub() Ui.Main.Button2.PerformClick())
+        Assert.Equal("Paused", ServiceStatus("Spooler"))
+        Ui.Run(Sub() Ui.Main.Button5.PerformClick())
+        Assert.Equal("Running", ServiceStatus("Spooler"))
     End Sub
 End Class

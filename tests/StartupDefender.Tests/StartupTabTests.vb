@@ -10,9 +10,10 @@ Public Class StartupTabTests
         Return Ui.Main.startList
     End Function
 
-    Private Shared Sub AddShortcut(ByVal name As String, ByVal target As String)
+    Private Shared Sub AddShortcut(ByVal name As String, ByVal target As String, Optional ByVal arguments As String = "")
         Dim shortcut As IWshShortcut = New WshShell().CreateShortcut(Path.Combine(Ui.StartupFolder, name))
         shortcut.TargetPath = target
+        shortcut.Arguments = arguments
         shortcut.Save()
     End Sub
 
@@ -113,15 +114,19 @@ Public Class StartupTabTests
     <Fact>
     Public Sub RunNowStartsTheCommandWithItsArguments()
         Dim script As String = Path.Combine(Ui.Temp, "run.sh")
-        File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ""$1"" > """ & Ui.Temp & "/ran""" & vbLf)
+        File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ""$*"" > """ & Ui.Temp & "/ran""" & vbLf)
         Process.Start("chmod", "+x " & script).WaitForExit()
         Ui.SetValue(Registry.CurrentUser, Ui.RunKey, "Runner", script & " hello")
+        AddShortcut("runner.lnk", script, "from shortcut")
         Ui.Run(Sub() Ui.Main.ToolStripButton1.PerformClick())
 
-        Ui.SelectRow(AddressOf StartList, "Runner")
-        Ui.Run(Sub() Ui.Main.RunProgramNowToolStripMenuItem.PerformClick())
+        For Each entryAndArguments As String() In {({"Runner", "hello"}), ({"runner.lnk", "from shortcut"})}
+            File.Delete(Ui.Temp & "/ran")
+            Ui.SelectRow(AddressOf StartList, entryAndArguments(0))
+            Ui.Run(Sub() Ui.Main.RunProgramNowToolStripMenuItem.PerformClick())
 
-        Ui.WaitUntil(Function() File.Exists(Ui.Temp & "/ran") AndAlso File.ReadAllText(Ui.Temp & "/ran") = "hello" & vbLf)
+            Ui.WaitUntil(Function() File.Exists(Ui.Temp & "/ran") AndAlso File.ReadAllText(Ui.Temp & "/ran") = entryAndArguments(1) & vbLf)
+        Next
     End Sub
 
     <Fact>

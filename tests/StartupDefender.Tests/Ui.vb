@@ -134,7 +134,7 @@ Friend NotInheritable Class Ui
         End Using
     End Function
 
-    'Empties the startup places and stops the monitor, so that each test starts from nothing.
+    'Empties the startup places, stops the monitor and shows the Startup tab, so that each test starts from nothing.
     Public Shared Sub Reset()
         For Each place As String In {RunKey, RunKey & "Once"}
             Registry.LocalMachine.DeleteSubKeyTree(place, False)
@@ -145,6 +145,7 @@ Friend NotInheritable Class Ui
             File.Delete(item)
         Next
         Run(Sub()
+                Main.TabControl1.SelectedIndex = 0
                 Main.ToolStripButton7.PerformClick()
                 Main.ListBox1.Items.Clear()
                 For Each extra As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot Main).ToArray()
