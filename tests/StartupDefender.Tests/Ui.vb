@@ -40,6 +40,11 @@ Friend NotInheritable Class Ui
         loopThread.SetApartmentState(ApartmentState.STA)
         loopThread.Start()
         ready.WaitOne()
+        'The thread ends before the runner unloads the tests, whose unload would cut off its painting.
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub()
+                                                             Invoker.Invoke(New MethodInvoker(AddressOf Application.ExitThread))
+                                                             loopThread.Join()
+                                                         End Sub
     End Sub
 
     'The main window: the program's default instance of Form1. Only for use on the window's thread.
