@@ -5,12 +5,11 @@
 ' stop, pause and resume a service by writing its new status back to that file.
 Imports System.IO
 
+'A WMI namespace path. This stand-in has only the one namespace, so the path is not read.
 Public Class ManagementPath
     Public Shared Property DefaultPath As ManagementPath
-    Public ReadOnly Property Path As String
 
     Public Sub New(ByVal path As String)
-        Me.Path = path
     End Sub
 End Class
 
