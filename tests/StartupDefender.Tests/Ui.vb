@@ -139,7 +139,8 @@ Friend NotInheritable Class Ui
         End Using
     End Function
 
-    'Empties the startup places, stops the monitor and shows the Startup tab, so that each test starts from nothing.
+    'Empties the startup places, stops the monitor and shows the Startup tab, so that each test
+    'starts from nothing.
     Public Shared Sub Reset()
         For Each place As String In {RunKey, RunKey & "Once"}
             Registry.LocalMachine.DeleteSubKeyTree(place, False)
