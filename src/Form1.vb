@@ -238,9 +238,9 @@ Partial Public Class Form1
 
             For j = 0 To ListBox1.Items.Count - 1
 
-                ' When a ListBox1 entry contains tmp6, this entry is blocked at once and the
+                ' When a ListBox1 entry is tmp6, this entry is blocked at once and the
                 ' method returns. Any other new entries from this pass wait for the next tick.
-                If InStr(ListBox1.Items(j), tmp6) <> 0 Then
+                If ListBox1.Items(j) = tmp6 Then
                     MonitorWin.RegBlock = True
                     MonitorWin.FileGoogle = tmp6
                     MonitorWin.Label2.Text = GetFileVersion(Stripper(tmp8)) & vbCr & vbCr & "Has attempted to attach itself to Windows startup"
@@ -456,8 +456,8 @@ Partial Public Class Form1
 
     'Google keys,processes and services
     Private Sub GoogleItToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GoogleItToolStripMenuItem.Click, ToolStripButton5.Click
-        ' SelIndex must be a valid index into startList. An empty list throws here.
-        GoogleIt(startList.Items(SelIndex).SubItems(0).Text)
+        ' GoogleItem is the name last clicked in the startup, processes or services list.
+        GoogleIt(GoogleItem)
     End Sub
 
     Private Sub Form1_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
@@ -604,6 +604,7 @@ Partial Public Class Form1
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim proc As Process
+        If ListW.SelectedIndices.Count = 0 Then Exit Sub
         Try
             ' GetProcessById throws if the process has already exited, and Kill throws if access
             ' is refused. Both cases end in the "Could not kill" message.
@@ -648,7 +649,7 @@ Partial Public Class Form1
     End Sub
     'Stores the selected process name for googling.
     Private Sub ListW_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListW.MouseUp
-        GoogleItem = ListW.Items(ProcSelIndex).SubItems(0).Text
+        If ListW.SelectedIndices.Count > 0 Then GoogleItem = ListW.Items(ProcSelIndex).SubItems(0).Text
     End Sub
     'Used for getting process index of selected item.
     Private Sub ListW_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListW.SelectedIndexChanged
@@ -792,9 +793,8 @@ Partial Public Class Form1
                 ' Read file.
                 FileOpen(fileNo, sFileName, OpenMode.Input)
                 While Not EOF(fileNo)
-                    ' Input stops at commas as well as at line ends, so a line containing a comma
-                    ' is read as several records.
-                    FileSystem.Input(fileNo, allTxt)
+                    ' Each line is one row, commas included.
+                    allTxt = LineInput(fileNo)
 
                     Dim itmx As Object = Split(allTxt, ";") ' Or use another delimeter like a comma or a tab.
                     .Items.Add(itmx(0))
@@ -817,6 +817,7 @@ Partial Public Class Form1
 
 
         Catch ex As Exception
+            lvwView.EndUpdate()
             MessageBox.Show("Error loading file", "File Error", MessageBoxButtons.OK)
         Finally
             ' Cleanup.
@@ -877,7 +878,7 @@ Partial Public Class Form1
     End Sub
     Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         ' Column 4 of the selected process row holds the process id.
-        If Trim(ListW.Items(ProcSelIndex).SubItems(4).Text) = "" Then
+        If ListW.SelectedIndices.Count = 0 OrElse Trim(ListW.Items(ProcSelIndex).SubItems(4).Text) = "" Then
             MsgBox("You need to select a process in the process list first", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
@@ -918,19 +919,19 @@ Partial Public Class Form1
     <StructLayout(LayoutKind.Sequential)> Private Class SHELLEXECUTEINFO
         Public cbSize As Integer
         Public fMask As Integer
-        Public hwnd As Integer
+        Public hwnd As IntPtr
         <MarshalAs(UnmanagedType.LPWStr), VBFixedString(255)> Public lpVerb As String = ""
         <MarshalAs(UnmanagedType.LPWStr), VBFixedString(255)> Public lpFile As String = ""
         <MarshalAs(UnmanagedType.LPWStr), VBFixedString(255)> Public lpParameters As String = ""
         <MarshalAs(UnmanagedType.LPWStr), VBFixedString(255)> Public lpDirectory As String = ""
         Public nShow As Integer
-        Public hInstApp As Integer
-        Public lpIDList As Integer
+        Public hInstApp As IntPtr
+        Public lpIDList As IntPtr
         Public lpClass As String
-        Public hkeyClass As Integer
+        Public hkeyClass As IntPtr
         Public dwHotKey As Integer
-        Public hIcon As Integer
-        Public hProcess As Integer
+        Public hIcon As IntPtr
+        Public hProcess As IntPtr
     End Class
 
 
@@ -1072,6 +1073,7 @@ Partial Public Class Form1
 
     'Deletes the selected entry from its registry key or its Startup folder.
     Private Sub DeleteToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteToolStripMenuItem1.Click, ToolStripButton2.Click
+        If startList.SelectedIndices.Count = 0 Then Exit Sub
         Dim item As ListViewItem = startList.Items(SelIndex)
         RemoveEntry(item.SubItems(3).Text <> "Start menu", item.SubItems(3).Text, item.SubItems(2).Text, item.Text)
         RefreshAll()
@@ -1079,6 +1081,7 @@ Partial Public Class Form1
 
     'Starts the selected entry's program with its arguments.
     Private Sub RunProgramNowToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RunProgramNowToolStripMenuItem.Click
+        If startList.SelectedIndices.Count = 0 Then Exit Sub
         Dim strCommand As String = startList.Items(SelIndex).SubItems(1).Text
         Dim strProgram As String = Stripper(strCommand)
         Process.Start(strProgram, Mid(strCommand, InStr(strCommand, strProgram) + Len(strProgram)).TrimStart(""""c, " "c))
@@ -1093,7 +1096,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub startList_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles startList.MouseUp
-        GoogleItem = startList.Items(SelIndex).SubItems(0).Text
+        If startList.SelectedIndices.Count > 0 Then GoogleItem = startList.Items(SelIndex).SubItems(0).Text
     End Sub
 
     'Hides the tray icon and closes the main window, which ends the program.
@@ -1125,7 +1128,7 @@ Partial Public Class Form1
             RegLocationOnly(value)
             MonitorWin.FileGoogle = tmp6
             For j As Integer = 0 To ListBox1.Items.Count - 1
-                If InStr(ListBox1.Items(j), tmp6) <> 0 Then
+                If ListBox1.Items(j) = tmp6 Then
                     MonitorWin.BlockIt()
                     Timer1.Enabled = True
                     Exit Sub

@@ -14,12 +14,13 @@ Public Class MonitorWin
         Form1.RemoveEntry(RegBlock, Form1.LMorCU, Form1.RegLoc, Form1.RegVal)
     End Sub
 
-    'Allow: the entry stays and joins the monitor's baseline, so it is not reported again.
+    'Allow: the entry stays and joins the monitor's baseline, so it is not reported again. Other
+    'new entries stay out of it, to be reported in turn.
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Form1.ListView1.Items.Clear()
-        Form1.ListView3.Items.Clear()
-        Form1.RecordReg(Form1.ListView1)
-        Form1.RecordStartMenu(Form1.ListView3)
+        Dim baseline As ListView = If(RegBlock, Form1.ListView1, Form1.ListView3)
+        For Each item As ListViewItem In If(RegBlock, Form1.ListView2, Form1.ListView4).Items
+            If item.Text = Form1.RegVal AndAlso item.SubItems(2).Text = Form1.RegLoc AndAlso item.SubItems(3).Text = Form1.LMorCU Then baseline.Items.Add(CType(item.Clone(), ListViewItem))
+        Next
         Me.Close()
     End Sub
 

@@ -50,20 +50,28 @@ Public Class MonitorTests
     <Fact>
     Public Sub OnlyABlockedNameIsRemovedAtOnce()
         Ui.Run(Sub() Ui.Main.ListBox1.Items.Add("Pest"))
-        Ui.SetValue(Registry.CurrentUser, Ui.RunKey, "Friend", "/opt/friend.exe")
+        Ui.SetValue(Registry.CurrentUser, Ui.RunKey, "Pes", "/opt/pes.exe")
         Tick()
         Ui.SetValue(Registry.CurrentUser, Ui.RunKey, "Pest", "/opt/pest.exe")
         Tick()
 
-        Assert.True(Ui.HasValue(Registry.CurrentUser, Ui.RunKey, "Friend"))
+        Assert.True(Ui.HasValue(Registry.CurrentUser, Ui.RunKey, "Pes"))
         Assert.False(Ui.HasValue(Registry.CurrentUser, Ui.RunKey, "Pest"))
     End Sub
 
     <Fact>
     Public Sub AllowKeepsTheValueAndItIsNotReportedAgain()
         Ui.SetValue(Registry.CurrentUser, Ui.RunKey, "Welcome", "/opt/welcome.exe")
+        Ui.SetValue(Registry.CurrentUser, Ui.RunKey, "Guest", "/opt/guest.exe")
         Tick()
-        Click(Function(alert) alert.Button1)
+        Dim alert As MonitorWin = Ui.OpenForm(Of MonitorWin)()
+        Dim allowed As String = Ui.Get(Function() alert.FileGoogle)
+        Click(Function(win) win.Button1)
+        'Both came at once: the one that the alert did not name is reported next.
+        Tick()
+        alert = Ui.OpenForm(Of MonitorWin)()
+        Assert.NotEqual(allowed, Ui.Get(Function() alert.FileGoogle))
+        Click(Function(win) win.Button1)
         Tick()
 
         Assert.True(Ui.HasValue(Registry.CurrentUser, Ui.RunKey, "Welcome"))

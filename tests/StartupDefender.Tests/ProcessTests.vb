@@ -84,6 +84,11 @@ Public Class ProcessTests
     Public Sub KillEndsTheSelectedProcess()
         Dim child As Process = StartCopy("sdkilled")
         SelectProcess(child)
+        'A refresh clears the selection, and Kill then ends nothing.
+        Refresh()
+        Ui.Run(Sub() Ui.Main.Button1.PerformClick())
+        Assert.False(child.WaitForExit(1000))
+        SelectProcess(child)
 
         Ui.Start(Sub() Ui.Main.Button1.PerformClick())
 
@@ -126,6 +131,9 @@ Public Class ProcessTests
         Dim first As Process = StartCopy("sdkept1")
         Dim second As Process = StartCopy("sdkept2")
         Try
+            Refresh()
+            Ui.Start(Sub() Ui.Main.Button12.PerformClick())
+            Assert.Equal("You need to select a process in the process list first", Ui.CloseMessage())
             SelectProcess(first)
             Ui.Start(Sub()
                          Ui.Main.ComboBox1.SelectedIndex = 0

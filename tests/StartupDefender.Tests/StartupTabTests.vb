@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports IWshRuntimeLibrary
 Imports Startup_Defender
 
@@ -46,6 +47,8 @@ Public Class StartupTabTests
         Ui.SetValue(Registry.CurrentUser, Ui.RunKey, "Kept", "C:\kept.exe")
         AddShortcut("doomed.lnk", "C:\doomed.exe")
         Ui.Run(Sub() Ui.Main.ToolStripButton1.PerformClick())
+        'With no row selected, Delete deletes nothing.
+        Ui.Run(Sub() Ui.Main.ToolStripButton2.PerformClick())
 
         Ui.SelectRow(AddressOf StartList, "Doomed")
         Ui.Run(Sub() Ui.Main.DeleteToolStripMenuItem1.PerformClick())
@@ -56,6 +59,8 @@ Public Class StartupTabTests
         Assert.True(Ui.HasValue(Registry.CurrentUser, Ui.RunKey, "Kept"))
         Assert.False(File.Exists(Path.Combine(Ui.StartupFolder, "doomed.lnk")))
         Assert.Equal({"Kept"}, Ui.Rows(AddressOf StartList).Select(Function(row) row.Split("|"c)(0)))
+        'A click where the deleted row was selects nothing.
+        Ui.Run(Sub() GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(StartList(), {New MouseEventArgs(MouseButtons.Left, 1, 5, 40, 0)}))
     End Sub
 
     Private Shared Function CreateEntry(ByVal place As String, ByVal name As String, ByVal target As String) As String
@@ -91,9 +96,14 @@ Public Class StartupTabTests
 
     <Fact>
     Public Sub SavedListLoadsBackTheSameRows()
-        Ui.SetValue(Registry.CurrentUser, Ui.RunKey, "One", """C:\Program Files\one.exe"" -a")
+        Ui.SetValue(Registry.CurrentUser, Ui.RunKey, "One", """C:\Program Files\one.exe"" -a,b")
         AddShortcut("two.lnk", "C:\two.exe")
+        'Loading before any save fails, and the list goes on showing its rows.
+        File.Delete(Application.ExecutablePath & "list.se")
+        Ui.Start(Sub() Ui.Main.ToolStripButton10.PerformClick())
+        Assert.Equal("Error loading file", Ui.CloseMessage())
         Ui.Run(Sub() Ui.Main.ToolStripButton1.PerformClick())
+        Assert.NotEqual(0, Ui.Get(Function() StartList.Items(0).Bounds.Height))
         Dim saved As String() = Ui.Rows(AddressOf StartList)
 
         Ui.Start(Sub() Ui.Main.ToolStripButton9.PerformClick())
@@ -119,6 +129,10 @@ Public Class StartupTabTests
         Ui.SetValue(Registry.CurrentUser, Ui.RunKey, "Runner", script & " hello")
         AddShortcut("runner.lnk", script, "from shortcut")
         Ui.Run(Sub() Ui.Main.ToolStripButton1.PerformClick())
+        'With no row selected, nothing is run.
+        Ui.Run(Sub() Ui.Main.RunProgramNowToolStripMenuItem.PerformClick())
+        Threading.Thread.Sleep(1000)
+        Assert.False(File.Exists(Ui.Temp & "/ran"))
 
         For Each entryAndArguments As String() In {({"Runner", "hello"}), ({"runner.lnk", "from shortcut"})}
             File.Delete(Ui.Temp & "/ran")
