@@ -238,19 +238,19 @@ Partial Public Class Form1
 
             For j = 0 To ListBox1.Items.Count - 1
 
-                ' When a ListBox1 entry is tmp6, this entry is blocked at once and the
+                ' When a ListBox1 entry is EntryName, this entry is blocked at once and the
                 ' method returns. Any other new entries from this pass wait for the next tick.
-                If ListBox1.Items(j) = tmp6 Then
+                If ListBox1.Items(j) = EntryName Then
                     MonitorWin.RegBlock = True
-                    MonitorWin.FileGoogle = tmp6
-                    MonitorWin.Label2.Text = GetFileVersion(Stripper(tmp8)) & vbCr & vbCr & "Has attempted to attach itself to Windows startup"
+                    MonitorWin.FileGoogle = EntryName
+                    MonitorWin.Label2.Text = GetFileVersion(Stripper(EntryCommand)) & vbCr & vbCr & "Has attempted to attach itself to Windows startup"
                     ' If the icon cannot be extracted, the failure is swallowed so the alert still
                     ' appears, only without the program icon.
                     Try
-                        icon = System.Drawing.Icon.ExtractAssociatedIcon(Stripper(tmp8))
+                        icon = System.Drawing.Icon.ExtractAssociatedIcon(Stripper(EntryCommand))
                         ' The list is cleared first so that index 0 is always the icon just added.
                         imlLargeListView.Images.Clear()
-                        imlLargeListView.Images.Add(tmp6, icon)
+                        imlLargeListView.Images.Add(EntryName, icon)
                         MonitorWin.ProgIcon.Image = imlLargeListView.Images(0)
                         MonitorWin.ProgIcon.Visible = True
                     Catch ex As Exception
@@ -264,14 +264,14 @@ Partial Public Class Form1
             Next
             MonitorWin.RegBlock = True
             RegLocationOnly(value.ToString)
-            MonitorWin.FileGoogle = tmp6
-            MonitorWin.Label2.Text = GetFileVersion(Stripper(tmp8)) & vbCr & vbCr & "Has attempted to attach itself to Windows startup"
+            MonitorWin.FileGoogle = EntryName
+            MonitorWin.Label2.Text = GetFileVersion(Stripper(EntryCommand)) & vbCr & vbCr & "Has attempted to attach itself to Windows startup"
 
             Try
-                icon = System.Drawing.Icon.ExtractAssociatedIcon(Stripper(tmp8))
+                icon = System.Drawing.Icon.ExtractAssociatedIcon(Stripper(EntryCommand))
                 imlLargeListView.Images.Clear()
 
-                imlLargeListView.Images.Add(tmp6, icon)
+                imlLargeListView.Images.Add(EntryName, icon)
                 MonitorWin.ProgIcon.Image = imlLargeListView.Images(0)
                 MonitorWin.ProgIcon.Visible = True
             Catch ex As Exception
@@ -1126,17 +1126,17 @@ Partial Public Class Form1
         For Each value As String In CompareArrays(StartupKeys(ListView3), StartupKeys(ListView4))
             MonitorWin.RegBlock = False
             RegLocationOnly(value)
-            MonitorWin.FileGoogle = tmp6
+            MonitorWin.FileGoogle = EntryName
             For j As Integer = 0 To ListBox1.Items.Count - 1
-                If ListBox1.Items(j) = tmp6 Then
+                If ListBox1.Items(j) = EntryName Then
                     MonitorWin.BlockIt()
                     Timer1.Enabled = True
                     Exit Sub
                 End If
             Next
-            MonitorWin.Label2.Text = GetFileVersion(Stripper(tmp8)) & vbCr & vbCr & "Has attempted to attach itself to Windows startup"
+            MonitorWin.Label2.Text = GetFileVersion(Stripper(EntryCommand)) & vbCr & vbCr & "Has attempted to attach itself to Windows startup"
             Try
-                MonitorWin.ProgIcon.Image = System.Drawing.Icon.ExtractAssociatedIcon(Stripper(tmp8)).ToBitmap()
+                MonitorWin.ProgIcon.Image = System.Drawing.Icon.ExtractAssociatedIcon(Stripper(EntryCommand)).ToBitmap()
                 MonitorWin.ProgIcon.Visible = True
             Catch ex As Exception
             End Try
@@ -1154,19 +1154,19 @@ Partial Public Class Form1
         Return keys
     End Function
 
-    Dim tmp6 As String
-    Dim tmp8 As String
+    Dim EntryName As String
+    Dim EntryCommand As String
 
     ''' <summary>
-    ''' Splits a compare key "hive;path;command;name" into LMorCU, RegLoc, tmp8 and the name in
-    ''' tmp6 and RegVal: the entry that the alert names and BlockIt removes.
+    ''' Splits a compare key "hive;path;command;name" into LMorCU, RegLoc, EntryCommand and the
+    ''' name in EntryName and RegVal: the entry that the alert names and BlockIt removes.
     ''' </summary>
     Sub RegLocationOnly(ByVal strKey As String)
         Dim parts() As String = Split(strKey, ";", 4)
         LMorCU = parts(0)
         RegLoc = parts(1)
-        tmp8 = parts(2)
-        tmp6 = parts(3)
+        EntryCommand = parts(2)
+        EntryName = parts(3)
         RegVal = parts(3)
     End Sub
 
