@@ -31,7 +31,7 @@ Public Class Create
   ''' Each load clears the previous entry and selects the all-users Startup folder as the default
   ''' type.
   ''' </summary>
-  Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+  Private Sub Create_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     TextBox5.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders", "Desktop", "") & "\"
     TextBox4.Text = ""
     TextBox6.Text = ""
