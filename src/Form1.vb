@@ -486,9 +486,9 @@ Partial Public Class Form1
             ' the call.
             info.cbSize = System.Runtime.InteropServices.Marshal.SizeOf(GetType(SHELLEXECUTEINFO))
             info.lpFile = Path
-            info.nShow = 5
+            info.nShow = SW_SHOW
             ' The "Properties" verb comes from the shell context menu and not from a registered
-            ' command, so it needs SEE_MASK_INVOKEIDLIST. nShow 5 is SW_SHOW.
+            ' command, so it needs SEE_MASK_INVOKEIDLIST.
             info.fMask = SEE_MASK_INVOKEIDLIST
             info.lpVerb = "Properties"
             ShellExecuteEX(info)
