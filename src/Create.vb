@@ -172,7 +172,7 @@ Public Class Create
     hImg = SHGetFileInfo(strFileName, 0, shinfo, System.Runtime.InteropServices.Marshal.SizeOf(shinfo), Create.SHGFI_ICON)
     Dim bmp As System.Drawing.Bitmap
     bmp = System.Drawing.Icon.FromHandle(shinfo.hIcon).ToBitmap()
-    imlLargeListView.Images.Add(strFileName.ToString(), bmp)
+    imlLargeListView.Images.Add(strFileName, bmp)
   End Sub
 
   Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

@@ -215,7 +215,6 @@ Partial Public Class Form1
 
         Dim tmparray As New ArrayList
         Dim tmparray2 As New ArrayList
-        Dim Count As Integer = 0
 
 
         Timer1.Enabled = False
@@ -234,7 +233,7 @@ Partial Public Class Form1
             Dim icon As Icon = SystemIcons.WinLogo
 
             Dim j
-            RegLocationOnly(value.ToString)
+            RegLocationOnly(value)
 
             For j = 0 To ListBox1.Items.Count - 1
 
@@ -263,7 +262,6 @@ Partial Public Class Form1
                 End If
             Next
             MonitorWin.RegBlock = True
-            RegLocationOnly(value.ToString)
             MonitorWin.FileGoogle = EntryName
             MonitorWin.Label2.Text = GetFileVersion(Stripper(EntryCommand)) & vbCr & vbCr & "Has attempted to attach itself to Windows startup"
 
@@ -553,7 +551,6 @@ Partial Public Class Form1
         Dim i As Integer = 1
         servicelist = System.ServiceProcess.ServiceController.GetServices
         ListView5.Visible = True
-        ListView5.Visible = True
         ListView5.Items.Clear()
         ListView5.Columns.Clear()
         ListView5.Columns.Add("Service", 315, HorizontalAlignment.Left)
@@ -656,9 +653,9 @@ Partial Public Class Form1
         ' When the selection is cleared, no index is present and ProcSelIndex keeps its last
         ' value.
         If ListW.SelectedIndices.Count > 0 Then
-            Dim SelItem As Object = ListW.SelectedIndices.Item(0)
+            Dim SelItem As Integer = ListW.SelectedIndices.Item(0)
             If SelItem >= 0 Then
-                ProcSelIndex = CType(SelItem, Integer)
+                ProcSelIndex = SelItem
             End If
         End If
     End Sub
@@ -669,28 +666,24 @@ Partial Public Class Form1
         ' Column 1 holds ServiceName, not DisplayName, because ServicesState matches it against
         ' the Win32_Service Name property.
         ServicesState("Start", ListView5.Items(ServSelIndex).SubItems(1).Text)
-        Dim off = ServSelIndex
         LoadServices()
     End Sub
 
     'Pauses service
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         ServicesState("Pause", ListView5.Items(ServSelIndex).SubItems(1).Text)
-        Dim off = ServSelIndex
         LoadServices()
     End Sub
 
     'Resumes service
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         ServicesState("Resume", ListView5.Items(ServSelIndex).SubItems(1).Text)
-        Dim off = ServSelIndex
         LoadServices()
     End Sub
 
     'Stops service
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ServicesState("Stop", ListView5.Items(ServSelIndex).SubItems(1).Text)
-        Dim off = ServSelIndex
         LoadServices()
     End Sub
 
@@ -761,9 +754,9 @@ Partial Public Class Form1
     Private Sub ListView5_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView5.SelectedIndexChanged
         ' When the selection is cleared, ServSelIndex keeps its last value.
         If ListView5.SelectedIndices.Count > 0 Then
-            Dim SelItem As Object = ListView5.SelectedIndices.Item(0)
+            Dim SelItem As Integer = ListView5.SelectedIndices.Item(0)
             If SelItem >= 0 Then
-                ServSelIndex = CType(SelItem, Integer)
+                ServSelIndex = SelItem
             End If
         End If
     End Sub
