@@ -61,7 +61,7 @@ Public Class ListviewItemSorterClass
             End If
             Dim culture As CultureInfo = CultureInfo.InvariantCulture
             If CultureInfoName <> culture.TwoLetterISOLanguageName Then culture = New CultureInfo(CultureInfoName)
-            result = String.Compare(strX, strY, CBool(CompareMethod = CompareMethod.Text), culture)
+            result = String.Compare(strX, strY, CompareMethod = CompareMethod.Text, culture)
         End If
         If Ascending Then Return result
         Return -result
