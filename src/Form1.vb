@@ -148,7 +148,7 @@ Partial Public Class Form1
     Public MouseClicked As Boolean
     Public MonitorWinShow As Boolean
     Public MainfrmShowTaskbar As Boolean
-    Public FileDirectory
+    Public ProgramPath
 
     Dim sysFileWin As String
     Dim sysFileDrive As String
@@ -472,7 +472,7 @@ Partial Public Class Form1
         ' Any quotes are removed from the path and the whole path is wrapped in one pair, so a
         ' path with spaces stays one argument. For example, "C:\My App\a.exe" becomes
         ' /N,,/select,"C:\My App\a.exe".
-        Dim psi As New ProcessStartInfo("explorer.exe", "/N,,/select,""" & Replace(CStr(FileDirectory), """", "") & """")
+        Dim psi As New ProcessStartInfo("explorer.exe", "/N,,/select,""" & Replace(CStr(ProgramPath), """", "") & """")
         psi.WindowStyle = ProcessWindowStyle.Maximized
         Process.Start(psi)
     End Sub
@@ -496,7 +496,7 @@ Partial Public Class Form1
     End Sub
     'Calles shell EX for propeties of file
     Private Sub OpenProgramPropertiesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenProgramPropertiesToolStripMenuItem.Click
-        ShowPropertiesDialog(FileDirectory)
+        ShowPropertiesDialog(ProgramPath)
     End Sub
 
     'Loads processes
@@ -1084,7 +1084,7 @@ Partial Public Class Form1
     Private Sub startList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles startList.SelectedIndexChanged
         If startList.SelectedIndices.Count > 0 Then
             SelIndex = startList.SelectedIndices.Item(0)
-            FileDirectory = Stripper(startList.Items(SelIndex).SubItems(1).Text)
+            ProgramPath = Stripper(startList.Items(SelIndex).SubItems(1).Text)
         End If
     End Sub
 

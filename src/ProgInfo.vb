@@ -4,7 +4,7 @@ Imports System.IO
 Public Class ProgInfo
 
     Private Sub ProgInfo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Label1.Text = CStr(Form1.FileDirectory)
+        Label1.Text = CStr(Form1.ProgramPath)
         If File.Exists(Label1.Text) Then
             Dim version As FileVersionInfo = FileVersionInfo.GetVersionInfo(Label1.Text)
             Label2.Text = "Description: " & version.FileDescription & vbCrLf & "Company: " & version.CompanyName & vbCrLf & _
